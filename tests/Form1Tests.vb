@@ -21,10 +21,12 @@ Public Class Form1Tests
 		Dim program As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(strProgramFolder, "TestGPP.exe") & """") With {.UseShellExecute = False})
 		Try
 			Dim watch As Stopwatch = Stopwatch.StartNew()
-			Do Until XWindows().Contains("""Test GPP"": (") Or watch.ElapsedMilliseconds > 15000
+			Dim strWindows As String = XWindows()
+			Do Until strWindows.Contains("""Test GPP"": (") Or watch.ElapsedMilliseconds > 15000
 				Threading.Thread.Sleep(200)
+				strWindows = XWindows()
 			Loop
-			Assert.Contains("""Test GPP"": (", XWindows())
+			Assert.Contains("""Test GPP"": (", strWindows)
 			Threading.Thread.Sleep(3000)
 			Assert.False(program.HasExited)
 		Finally
