@@ -55,14 +55,14 @@ Inherits System.Windows.Forms.Form
 	''' <summary>
 	''' With no Unicode modifier, these Declare statements pass strings as ANSI.
 	''' </summary>
-	Private Declare Function GPSL_SetTextLineData Lib "gpcomms.dll" (ByVal wTextPosX As Short, ByVal wTextPosY As Short, ByVal LPCTSTR As String, ByVal dwTextColor As Integer, ByVal bBlackBackground As Boolean, ByVal cSize As Byte, ByVal bTextBold As Boolean, ByVal cFontFamily As Byte) As Boolean
+	Private Declare Function GPSL_SetTextLineData Lib "gpcomms.dll" (ByVal wTextPosX As Short, ByVal wTextPosY As Short, ByVal pText As String, ByVal dwTextColor As Integer, ByVal bBlackBackground As Boolean, ByVal cSize As Byte, ByVal bTextBold As Boolean, ByVal cFontFamily As Byte) As Boolean
 	Private Declare Function GPSL_ShowText Lib "gpcomms.dll" (ByVal bShowIt As Boolean) As Boolean
 
 	Private Declare Function GPML_SetTextMultilineData Lib "gpcomms.dll" (ByVal wPosX As Short, ByVal wPosY As Short, ByVal pText As String, ByVal dwTextColor As Integer, ByVal bBlackBackground As Boolean, ByVal cFontSize As Byte, ByVal bTextBold As Boolean, ByVal wSizeX As Short, ByVal wSizeY As Short, ByVal cFontFamily As Byte) As Boolean
 	Private Declare Function GPML_ShowText Lib "gpcomms.dll" (ByVal bShowIt As Boolean) As Boolean
 
 
-	Private Declare Function GPPIC_LoadNewPicture Lib "gpcomms.dll" (ByVal LPCTSTR As String) As Boolean
+	Private Declare Function GPPIC_LoadNewPicture Lib "gpcomms.dll" (ByVal pPath As String) As Boolean
 	Private Declare Function GPPIC_ShowPicturePos Lib "gpcomms.dll" (ByVal bShowIt As Boolean, ByVal wPosX As Short, ByVal wPosY As Short) As Boolean
 
 	Private Declare Function GPSI_GetScreenSize Lib "gpcomms.dll" (ByRef piScreenX As Integer, ByRef piScreenY As Integer) As Boolean
