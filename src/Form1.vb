@@ -76,7 +76,7 @@ Inherits System.Windows.Forms.Form
 
 		' ToArgb packs the colour as AARRGGBB. Opaque red is &HFFFF0000, which is -65536 as an
 		' Integer.
-		iColor = System.Drawing.Color.FromArgb(255, 255, 0, 0).ToArgb
+		iColor = System.Drawing.Color.Red.ToArgb
 		strText = "Hello there"
 		GPSL_SetTextLineData(g_wTestMenusPosX, g_wTestMenusPosY, strText, iColor, True, 50, True, 0)
 		GPSL_ShowText(True)
