@@ -108,8 +108,8 @@ Inherits System.Windows.Forms.Form
 		' Both sizes start at zero, so a call that writes nothing shows "N/A". A zero width or
 		' height also counts as unknown.
 		If Not iScreenX = 0 And Not iScreenY = 0 Then
-			lblScreenSize.Text = lblScreenSize.Text & "W: " & CStr(iScreenX)
-			lblScreenSize.Text = lblScreenSize.Text & ", H: " & CStr(iScreenY)
+			lblScreenSize.Text = lblScreenSize.Text & "W: " & iScreenX
+			lblScreenSize.Text = lblScreenSize.Text & ", H: " & iScreenY
 			tmrScreenSize.Enabled = True
 		Else
 			lblScreenSize.Text = lblScreenSize.Text & "N/A"
